@@ -17,7 +17,7 @@ Public Class frmScriptFolder
         ' Either slash counts as a trailing separator, so "C:\Scripts" becomes "C:\Scripts\" and
         ' "C:/Scripts/" is kept as is.
         If tempstr.Substring(tempstr.Length - 1, 1) <> "\" And tempstr.Substring(tempstr.Length - 1, 1) <> "/" Then
-            tempstr &= "\"
+            tempstr &= Path.DirectorySeparatorChar
         End If
         'folder ends with a proper \ / 
         My.Settings.ExportDirectory = tempstr
@@ -38,7 +38,7 @@ Public Class frmScriptFolder
         Dim tempstr As String
         tempstr = txtScriptFolder.Text
         If tempstr.Substring(tempstr.Length - 1, 1) <> "\" And tempstr.Substring(tempstr.Length - 1, 1) <> "/" Then
-            tempstr &= "\"
+            tempstr &= Path.DirectorySeparatorChar
         End If
         'folder ends with a proper \ / 
         Try

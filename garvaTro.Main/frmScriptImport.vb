@@ -32,7 +32,7 @@ Public Class frmScriptImport
         ' Clearing also drops every check mark, so any rebuild loses the user's selection.
         clbScripts.Items.Clear()
         sdir = My.Settings.ExportDirectory
-        If Not sdir.Substring(sdir.Length - 1) = "\" Then sdir += "\"
+        If Not sdir.Substring(sdir.Length - 1) = Path.DirectorySeparatorChar Then sdir += Path.DirectorySeparatorChar
 
         Try
             Dim di As New System.IO.DirectoryInfo(sdir)
@@ -93,7 +93,7 @@ Public Class frmScriptImport
                 SelectedScripts = True
 
                 fs = My.Settings.ExportDirectory
-                If Not (fs.Substring(fs.Length - 1) = "\") Then fs += "\"
+                If Not (fs.Substring(fs.Length - 1) = Path.DirectorySeparatorChar) Then fs += Path.DirectorySeparatorChar
                 fs += clbScripts.Items(idx).ToString
                 sb = New StreamReader(fs)
                 scriptpart = sb.ReadToEnd
@@ -119,7 +119,7 @@ Public Class frmScriptImport
                         ' Keeps the path up to 14 characters before the first "bin". For example,
                         ' "D:\x\abcdefghijklm\bin\Debug" has "bin" at 19, so 19 - 14 = 5 gives
                         ' "D:\x\" and then "D:\x\VBscripts\".
-                        appl = appl2.Substring(0, idxp - 14) & "VBscripts\"
+                        appl = appl2.Substring(0, idxp - 14) & "VBscripts" & Path.DirectorySeparatorChar
                         appl = appl & cboFiles.Items(cboFiles.SelectedIndex).ToString
 
                         ' Append mode adds to the end of the target file and keeps its current
@@ -145,7 +145,7 @@ Public Class frmScriptImport
 
                         appl2 = My.Application.Info.DirectoryPath
                         idxp = appl2.IndexOf("bin")
-                        appl = appl2.Substring(0, idxp - 14) & "CSscripts\"
+                        appl = appl2.Substring(0, idxp - 14) & "CSscripts" & Path.DirectorySeparatorChar
                         appl = appl & cboFiles.Items(cboFiles.SelectedIndex).ToString
 
                         sw = New StreamWriter(appl, True)

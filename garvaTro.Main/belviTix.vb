@@ -389,7 +389,7 @@ Public Class belviTix
         ' place relative to the build output. If "bin" is absent, IndexOf gives -1 and Substring
         ' throws.
         Dim I As Integer = AppLocation.IndexOf("bin")
-        AppLocation = AppLocation.Substring(0, I - 14) & "CSscripts\"
+        AppLocation = AppLocation.Substring(0, I - 14) & "CSscripts" & Path.DirectorySeparatorChar
         Dim di As IO.DirectoryInfo
         Dim aryFi() As IO.FileInfo
         Dim fi As IO.FileInfo
@@ -455,7 +455,7 @@ Public Class belviTix
         Dim I As Integer = AppLocation.IndexOf("bin")
         ' Same path rule as GetCsScripts: cut 14 characters before the first "bin" and append
         ' "VBscripts\".
-        AppLocation = AppLocation.Substring(0, I - 14) & "VBscripts\"
+        AppLocation = AppLocation.Substring(0, I - 14) & "VBscripts" & Path.DirectorySeparatorChar
         Dim di As IO.DirectoryInfo
         Dim aryFi() As IO.FileInfo
         Dim fi As IO.FileInfo
@@ -508,7 +508,7 @@ Public Class belviTix
         Dim AppLocation As String = My.Application.Info.DirectoryPath
         Dim I As Integer = AppLocation.IndexOf("bin")
         AppLocation = AppLocation.Substring(0, I - 14)
-        Dim sProjectFile As String = AppLocation & "VBscripts\VBscripts.vbproj"
+        Dim sProjectFile As String = Path.Combine(AppLocation, "VBscripts", "VBscripts.vbproj")
         Dim strReader As System.IO.StreamReader = File.OpenText(sProjectFile)
         Dim Line As String
 
@@ -540,7 +540,7 @@ Public Class belviTix
         Dim AppLocation As String = My.Application.Info.DirectoryPath
         Dim I As Integer = AppLocation.IndexOf("bin")
         AppLocation = AppLocation.Substring(0, I - 14)
-        Dim sProjectFile As String = AppLocation & "CSscripts\CSscripts.csproj"
+        Dim sProjectFile As String = Path.Combine(AppLocation, "CSscripts", "CSscripts.csproj")
         Dim strReader As System.IO.StreamReader = File.OpenText(sProjectFile)
         Dim Line As String
 
@@ -646,7 +646,7 @@ Public Class belviTix
 
         Dim UsingDirectives As New Specialized.StringCollection
 
-        Dim programText As String = My.Computer.FileSystem.ReadAllText(fn)
+        Dim programText As String = My.Computer.FileSystem.ReadAllText(fn).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
         Dim tree As SyntaxTree = CSharpSyntaxTree.ParseText(programText)
 
         Dim root As CSharpSyntaxNode = tree.GetRoot()
@@ -856,7 +856,7 @@ Public Class belviTix
 
         Dim ImportsDirectives As New Specialized.StringCollection
 
-        Dim programText As String = My.Computer.FileSystem.ReadAllText(fn)
+        Dim programText As String = My.Computer.FileSystem.ReadAllText(fn).Replace(vbCrLf, vbLf).Replace(vbLf, vbCrLf)
         Dim tree As SyntaxTree = VisualBasicSyntaxTree.ParseText(programText)
 
         Dim root As VisualBasicSyntaxNode = tree.GetRoot()
@@ -1104,7 +1104,7 @@ Public Class belviTix
     ''' </summary>
     Friend Sub DeleteDebugLog()
         Dim dbgFolder As String = My.Settings.DebugLogPath
-        If dbgFolder.Substring(dbgFolder.Length - 1, 1) <> "\" Then dbgFolder = dbgFolder & "\"
+        If dbgFolder.Substring(dbgFolder.Length - 1, 1) <> Path.DirectorySeparatorChar Then dbgFolder = dbgFolder & Path.DirectorySeparatorChar
 
         If Directory.Exists(dbgFolder) Then
             Try

@@ -9,10 +9,11 @@ Module Util
     Public callback As IAppCallbackAPI
     Friend sep As String = Chr(182)
     Friend qTriggers As New Queue(Of ScriptData)
+    Friend Triggers As New System.ComponentModel.BindingList(Of TriggerData)
     Friend ln As Long = 0
     Friend StartupComplete As Boolean = False
-    Friend SavedLocation As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\tenScriptAidLocation.txt"
-    Friend SavedLocation2 As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & "\tenHsEventsLocation.txt"
+    Friend SavedLocation As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar & "tenScriptAidLocation.txt"
+    Friend SavedLocation2 As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments & IO.Path.DirectorySeparatorChar & "tenHsEventsLocation.txt"
 
     Public theMainForm As belviTix
     Friend ExportForm As New frmScriptExport
