@@ -189,8 +189,6 @@ Public Class PbxRecordReceived
             If CallerName.Length < 3 Then
                 CallerName = GetFromOpenCNAM(PhoneNumber)
                 PhoneNumberType = "From Web"
-            Else
-                CallerName = ""
             End If
 
         End If
