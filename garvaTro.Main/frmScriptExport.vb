@@ -21,7 +21,7 @@ Public Class frmScriptExport
     End Sub
 
     Private Sub btnClose_Click(sender As Object, e As EventArgs) Handles btnClose.Click
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
     Private Sub btnSelectAll_Click(sender As Object, e As EventArgs) Handles btnSelectAll.Click
@@ -160,7 +160,7 @@ Public Class frmScriptExport
 
     Private Sub tmrCloseForm_Tick(sender As Object, e As EventArgs) Handles tmrCloseForm.Tick
         tmrCloseForm.Stop()
-        Me.Hide()
+        Me.DialogResult = DialogResult.Cancel
 
     End Sub
 End Class

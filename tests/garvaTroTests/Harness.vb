@@ -58,6 +58,8 @@ Friend Module Harness
 
     Private Sub CloseMessageBoxes(sender As Object, e As EventArgs)
         For Each f As Form In New ArrayList(Application.OpenForms)
+            ' Dialogs are closed undisposed; Mono's finalizer for one fails in GDI+ as End exits the process.
+            GC.SuppressFinalize(f)
             If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
                 Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f)
                 SyncLock MessageBoxTexts
@@ -100,10 +102,14 @@ Friend Module Harness
     ''' <summary>Waits for an open form of type T, such as a dialog that BeginUi opened.</summary>
     Friend Function FindForm(Of T As Form)(Optional ByVal seconds As Integer = 15) As T
         Dim found As T = Nothing
-        WaitFor(Function()
-                    found = OnUi(Function() Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible))
-                    Return found IsNot Nothing
-                End Function, seconds)
+        Try
+            WaitFor(Function()
+                        found = OnUi(Function() Application.OpenForms.OfType(Of T).FirstOrDefault(Function(f) f.Visible))
+                        Return found IsNot Nothing
+                    End Function, seconds)
+        Catch ex As TimeoutException
+            Throw New TimeoutException(GetType(T).Name & " not shown; open: " & OnUi(Function() String.Join(", ", Application.OpenForms.Cast(Of Form).Select(Function(f) f.Name & If(f.Visible, "", "(hidden)")))))
+        End Try
         Return found
     End Function
 

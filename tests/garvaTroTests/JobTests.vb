@@ -67,6 +67,7 @@ Public Class JobTests
         StringAssert.Contains("public void Main(object parms)", text)
         StringAssert.DoesNotContain("@DONOTEXPORT", text)
         StringAssert.StartsWith("The following scripts have been exported", TakeMessageBoxTexts().Last())
+        Assert.IsTrue(OnUi(Function() MainForm.Enabled), "main form usable again after the export dialog")
     End Sub
 
     <Test, Order(7)>
