@@ -1542,7 +1542,7 @@ Public Class belviTix
     Private Sub btnDebugLogs_Click(sender As System.Object, e As System.EventArgs) Handles btnDebugLogs.Click
 
         Dim dbgFolder As String = My.Settings.DebugLogPath
-        If dbgFolder.Substring(dbgFolder.Length - 1, 1) <> "\" Then dbgFolder = dbgFolder & "\"
+        If dbgFolder.Substring(dbgFolder.Length - 1, 1) <> Path.DirectorySeparatorChar Then dbgFolder = dbgFolder & Path.DirectorySeparatorChar
 
         If File.Exists(dbgFolder & "Debug_Composite.Log") Then
 
@@ -1635,7 +1635,7 @@ Public Class belviTix
     Private Sub tenScriptAidMenuItem_Click(sender As Object, e As EventArgs) Handles tenScriptAidMenuItem.Click
 
         Dim myFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-        Dim ApplocationLocation As String = myFolder & "\tenScriptAidLocation.txt"
+        Dim ApplocationLocation As String = myFolder & Path.DirectorySeparatorChar & "tenScriptAidLocation.txt"
         If Not File.Exists(ApplocationLocation) Then
             MsgBox("Could not find the saved location of TenScriptAid" & Environment.NewLine & Environment.NewLine _
             & "Make sure that you have run tenScriptAid 1.25 or higher at least once", , "belviTix")
@@ -1682,7 +1682,7 @@ Public Class belviTix
     Private Sub tenHsEventsMenuItem_Click(sender As Object, e As EventArgs) Handles tenHsEventsMenuItem.Click
 
         Dim myFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-        Dim ApplocationLocation As String = myFolder & "\tenHsEventsLocation.txt"
+        Dim ApplocationLocation As String = myFolder & Path.DirectorySeparatorChar & "tenHsEventsLocation.txt"
         If Not File.Exists(ApplocationLocation) Then
             MsgBox("Could not find the saved location of tenHsEvents" & Environment.NewLine & Environment.NewLine _
             & "Make sure that you have run tenHsEvents at least once", , "belviTix")
@@ -1732,7 +1732,7 @@ Public Class belviTix
 
             If chkUseHsEventsForLog.Checked Then
                 Dim myFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-                Dim ApplocationLocation As String = myFolder & "\tenHsEventsLocation.txt"
+                Dim ApplocationLocation As String = myFolder & Path.DirectorySeparatorChar & "tenHsEventsLocation.txt"
                 If Not File.Exists(ApplocationLocation) Then
                     MsgBox("Could not find the saved location of tenHsEvents" & Environment.NewLine & Environment.NewLine _
                     & "Make sure that you have run tenHsEvents at least once", , "belviTix")

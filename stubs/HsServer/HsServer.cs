@@ -1,7 +1,8 @@
 // STAND-IN for the home-automation server that garvaTro plugs into, which cannot be had. It listens
 // on this machine (port 10400), holds devices loaded from devices.txt and global variables in
 // memory, prints log and speech lines to its console, answers the HomeSeerAPI calls the plug-in and
-// its scripts make, and calls the plug-in's InitIO after it connects. Typed commands (see Help) list
+// its scripts make, and calls the plug-in's InitIO after it connects. While the plug-in has set
+// DebugMode above 0, each log line is also appended to Debug_Composite.Log in the working folder. Typed commands (see Help) list
 // devices and logs, call the plug-in's PluginFunction, change device values and shut the plug-in down.
 using System;
 using System.Collections.Generic;
@@ -46,6 +47,7 @@ namespace HsServer
         public readonly List<Channel> Channels = new List<Channel>();
         public double Latitude, Longitude;
         public int InitIODelayMs = 1000;
+        public int DebugMode;
         private TcpListener listener;
 
         /// <summary>Reads "ref|location2|location|name|value|label=value;label (value)=min-max" lines
@@ -114,7 +116,11 @@ namespace HsServer
         public void Write(string type, string message)
         {
             var line = DateTime.Now.ToString("HH:mm:ss") + " " + type + ": " + message;
-            lock (Log) Log.Add(line);
+            lock (Log)
+            {
+                Log.Add(line);
+                if (DebugMode > 0) File.AppendAllText("Debug_Composite.Log", line + Environment.NewLine);
+            }
             Console.WriteLine(line);
         }
 
@@ -204,7 +210,7 @@ namespace HsServer
         public void Hello(string service) => Service = service;
 
         public double APIVersion => 3.0;
-        public int DebugMode { get; set; }
+        public int DebugMode { get => host.DebugMode; set => host.DebugMode = value; }
 
         public bool Connect(string pluginName, string instance)
         {

@@ -20,7 +20,8 @@ Public Class JobTests
         StringAssert.Contains("Config link belviTix registered for belviTix", ServerLog())
         StringAssert.Contains("belviTix: Started", ServerLog())
         ' Debug logging was on, so the old composite log is gone and its button shows.
-        Assert.IsFalse(File.Exists(Path.Combine(Setup.Work, "debug", "Debug_Composite.Log")))
+        Dim log = Path.Combine(Setup.Work, "Debug_Composite.Log")
+        Assert.IsFalse(File.Exists(log) AndAlso File.ReadAllText(log).StartsWith("old"))
         Assert.IsTrue(OnUi(Function() MainForm.btnDebugLogs.Visible))
     End Sub
 
@@ -115,6 +116,21 @@ Public Class JobTests
     End Sub
 
     <Test, Order(10)>
+    Public Sub ShowHsDebugLogOpensTheServersLogInTheViewer()
+        Dim log = Path.Combine(Setup.Work, "Debug_Composite.Log")
+        StringAssert.Contains("belviTix: Started", File.ReadAllText(log))
+        Environment.SetEnvironmentVariable("PATH", Path.Combine(Root, "stubs", "Notepad") & Path.PathSeparator & Environment.GetEnvironmentVariable("PATH"))
+        OnUi(Sub() MainForm.btnDebugLogs.PerformClick())
+        Dim viewer = MainForm.DebugLogProccess
+        Try
+            WaitFor(Function() File.ReadAllText("/proc/" & viewer.Id & "/cmdline").EndsWith("Viewer.exe" & vbNullChar & log & vbNullChar))
+            Assert.IsFalse(OnUi(Function() MainForm.lstLog.Items.Cast(Of String).Any(Function(l) l.Contains("Could not find Debug Log"))))
+        Finally
+            viewer.Kill()
+        End Try
+    End Sub
+
+    <Test, Order(11)>
     Public Sub DebugSettingsAreSavedAndApplied()
         BeginUi(Sub() MainForm.mnuHsLogSettings.PerformClick())
         Dim f = FindForm(Of frmDebugSettings)()
@@ -130,7 +146,7 @@ Public Class JobTests
         Assert.AreEqual(Path.Combine(Setup.Work, "other"), Settings.DebugLogPath)
     End Sub
 
-    <Test, Order(11)>
+    <Test, Order(12)>
     Public Sub UpdateCheckReportsAndSavesTheChoice()
         TakeMessageBoxTexts()
         Dim done = BeginUi(Sub() MainForm.mnuCheckForUpdates.PerformClick())
@@ -146,7 +162,7 @@ Public Class JobTests
         Assert.IsTrue(Settings.AutoUpdates)
     End Sub
 
-    <Test, Order(12)>
+    <Test, Order(13)>
     Public Sub TriggersFormShowsTriggersAndDevices()
         Dim shown = OnUi(Function()
                              Util.Triggers.Add(New TriggerData("Virtual Virtual Guests", "Value Change", "TryIt.vb", "TryIt", "Main", "x"))
@@ -161,7 +177,7 @@ Public Class JobTests
         StringAssert.Contains("0001  Virtual.Virtual.Guests", shown(2))
     End Sub
 
-    <Test, Order(13)>
+    <Test, Order(14)>
     Public Sub DeviceControlScriptsSwitchTheSprinkler()
         OnUi(Sub() MainForm.RunScript("SprinklerOn", "Main", {""}))
         Assert.AreEqual(100, Server.Find(20).Value)
@@ -169,14 +185,14 @@ Public Class JobTests
         Assert.AreEqual(0, Server.Find(20).Value)
     End Sub
 
-    <Test, Order(14)>
+    <Test, Order(15)>
     Public Sub HouseStatusReadsDevicesAndVariables()
         OnUi(Sub() MainForm.RunScript("HouseStatus", "Main", {""}))
         StringAssert.StartsWith("house alarm is Ready To Arm", CStr(Server.Vars("HouseStatus")))
         StringAssert.Contains("ten is now controlling the Sonos Kitchen player", CStr(Server.Vars("HouseStatus")))
     End Sub
 
-    <Test, Order(15)>
+    <Test, Order(16)>
     Public Sub PbxRecordNamesTheCallerFromTheLocalStore()
         Using con As New System.Data.SQLite.SQLiteConnection("data source=""d:\files\maillist\MailList.db3""")
             con.Open()
@@ -195,5 +211,28 @@ Public Class JobTests
             con.Open()
             Assert.AreEqual("Jane Caller|Call", New System.Data.SQLite.SQLiteCommand("SELECT Name || '|' || Type FROM PhoneLog", con).ExecuteScalar())
         End Using
+    End Sub
+
+    <Test, Order(17)>
+    Public Sub HelpMenuAndLogOptionStartTheSavedHelpers()
+        Dim helper = Path.Combine(Setup.Work, "helper.sh"), ran = Path.Combine(Setup.Work, "helper.ran")
+        File.WriteAllText(helper, "#!/bin/sh" & vbLf & "echo ran >> '" & ran & "'" & vbLf)
+        Process.Start("chmod", "+x " & helper).WaitForExit()
+        Dim docs = Environment.GetFolderPath(Environment.SpecialFolder.MyDocuments)
+        File.WriteAllText(Path.Combine(docs, "tenScriptAidLocation.txt"), helper)
+        File.WriteAllText(Path.Combine(docs, "tenHsEventsLocation.txt"), helper)
+        TakeMessageBoxTexts()
+        Try
+            OnUi(Sub() MainForm.tenScriptAidMenuItem.PerformClick())
+            WaitFor(Function() File.Exists(ran) AndAlso File.ReadAllLines(ran).Length = 1)
+            OnUi(Sub() MainForm.tenHsEventsMenuItem.PerformClick())
+            WaitFor(Function() File.ReadAllLines(ran).Length = 2)
+            OnUi(Sub() MainForm.chkUseHsEventsForLog.Checked = True)
+            WaitFor(Function() File.ReadAllLines(ran).Length = 3)
+            CollectionAssert.IsEmpty(TakeMessageBoxTexts())
+        Finally
+            OnUi(Sub() MainForm.chkUseHsEventsForLog.Checked = False)
+            File.Delete(Path.Combine(docs, "tenHsEventsLocation.txt"))
+        End Try
     End Sub
 End Class
