@@ -2,8 +2,9 @@
 // on this machine (port 10400), holds devices loaded from devices.txt and global variables in
 // memory, prints log and speech lines to its console, answers the HomeSeerAPI calls the plug-in and
 // its scripts make, and calls the plug-in's InitIO after it connects. While the plug-in has set
-// DebugMode above 0, each log line is also appended to Debug_Composite.Log in the working folder. Typed commands (see Help) list
-// devices and logs, call the plug-in's PluginFunction, change device values and shut the plug-in down.
+// DebugMode above 0, each log line is also appended to Debug_Composite.Log in the working folder.
+// Typed commands (see Help) list devices and logs, call the plug-in's PluginFunction, change device
+// values and shut the plug-in down.
 using System;
 using System.Collections.Generic;
 using System.IO;
