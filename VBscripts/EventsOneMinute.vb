@@ -263,6 +263,7 @@ Public Class PbxRecordReceived
         dbcmd.Parameters.AddWithValue("@Name", pCallerName)
         dbcmd.Parameters.AddWithValue("@Type", pCallerType)
         dbcmd.ExecuteNonQuery()
+        dbcon.Close()
 
     End Sub
 
@@ -446,7 +447,7 @@ Friend Class SendToTablet
         NewStyleUrlCmd = "https://autoremotejoaomgcd.appspot.com/sendmessage?key=YOUR_AUTOREMOTE_KEY&message="
         MessageText = Parms.ToString
 
-        RC = SendPush(NewStyleUrlCmd & MessageText)
+        RC = SendPush(NewStyleUrlCmd & Uri.EscapeDataString(MessageText))
 
         ' Only the literal body OK counts as success. "Grab Error" for a non-200 status and the
         ' empty string left by a caught exception are both logged together with the message.
@@ -822,6 +823,9 @@ Public Class SendAnEmail
             ' Failures come back as text rather than as an exception; Main logs any non-empty
             ' result.
             Return "Send Failed: " & ex.Message & ".  EmailSubject: " & EmailSubject
+        Finally
+            Server.Dispose()
+            Message.Dispose()
         End Try
 
         Return ""

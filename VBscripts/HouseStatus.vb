@@ -87,7 +87,7 @@ Class HouseStatus
         If hs.DeviceValueEx(hs.GetDeviceRefByName("Master Bath Fan")) <> 0 Then st.Append(", master bath ceiling fan is on")
 
         'garage
-        If hs.DeviceValueEx(hs.GetDeviceRefByName("Garage Garage Ceiling")) <> 0 Then st.Append(", ' the garage light is on")
+        If hs.DeviceValueEx(hs.GetDeviceRefByName("Garage Garage Ceiling")) <> 0 Then st.Append(", the garage light is on")
 
         'garage doors
         If hs.DeviceValueEx(hs.GetDeviceRefByName("Elk M1 Zone UltraM1G3 Plugin Zone 066 [Garage Door SO]")) <> 1 Or

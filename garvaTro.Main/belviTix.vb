@@ -529,6 +529,7 @@ Public Class belviTix
                 Util.ProjectFiles.Add(ProjectFileName.ToUpper, ProjectFileName.ToUpper)
             End If
         End While
+        strReader.Close()
 
     End Sub
 
@@ -558,6 +559,7 @@ Public Class belviTix
                 Util.ProjectFiles.Add(ProjectFileName.ToUpper, ProjectFileName.ToUpper)
             End If
         End While
+        strReader.Close()
 
     End Sub
 
@@ -1332,7 +1334,7 @@ Public Class belviTix
 
             MyLog("belviTix Closing")
             If Not hs Is Nothing Then hs.DebugMode = 0
-            hs.WriteLog("belviTix", "belviTix Closing")
+            If Not hs Is Nothing Then hs.WriteLog("belviTix", "belviTix Closing")
             HSPI.bShutDown = True
         Catch ex As Exception
 

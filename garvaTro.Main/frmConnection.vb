@@ -16,10 +16,10 @@ Public Class frmConnection
     End Sub
 
     Private Sub txtHsComputer_TextChanged(sender As Object, e As EventArgs) Handles txtHsComputer.TextChanged
-        ' Setting Text reruns this handler, which trims the last character until no colon remains.
+        ' A colon is removed wherever it was typed; the rest of the address stays.
         If txtHsComputer.Text.Contains(":") Then
             Beep()
-            txtHsComputer.Text = txtHsComputer.Text.Substring(0, txtHsComputer.Text.Length - 1)
+            txtHsComputer.Text = txtHsComputer.Text.Replace(":", "")
         End If
     End Sub
 

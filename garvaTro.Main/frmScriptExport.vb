@@ -1,6 +1,8 @@
 Public Class frmScriptExport
 
     Private Sub clbScripts_SelectedIndexChanged(sender As Object, e As EventArgs) Handles clbScripts.SelectedIndexChanged
+        ' Clearing the list for another file leaves no selection.
+        If clbScripts.SelectedIndex = -1 Then Exit Sub
         Dim toExport As String = clbScripts.Items(clbScripts.SelectedIndex).ToString
         lblScript.Text = toExport
         txtScript.Text = ""
@@ -38,8 +40,8 @@ Public Class frmScriptExport
         Dim ClassName As String
         Dim DestinationDirectory As String
         Dim theMsg As String
-        ' Resized per class by ReDim Preserve below; the initial size of six is never written as
-        ' is once a line is kept.
+        ' Emptied for each class and grown by ReDim Preserve below, so a class with no kept line
+        ' is written as an empty file.
         Dim excode(5) As String
         Dim theActualLine As String
         Dim nn As Integer
@@ -57,6 +59,7 @@ Public Class frmScriptExport
                 ClassName = clbScripts.Items(xx).ToString
 
                 nn = 0
+                ReDim excode(-1)
                 For ii As Integer = 0 To Exports(ClassName).Count - 1
                     theActualLine = Exports(ClassName).Item(ii)
                     ' Case-insensitive match; the whole marked line is dropped, not just the
@@ -155,6 +158,7 @@ Public Class frmScriptExport
     Private Sub btnScriptFolder_Click(sender As Object, e As EventArgs) Handles btnScriptFolder.Click
         Dim frmFolderPath As New frmScriptFolder
         frmFolderPath.ShowDialog()
+        frmFolderPath.Dispose()
         frmFolderPath = Nothing
     End Sub
 

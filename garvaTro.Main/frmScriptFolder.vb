@@ -15,8 +15,8 @@ Public Class frmScriptFolder
         Dim tempstr As String
         tempstr = txtScriptFolder.Text
         ' Either slash counts as a trailing separator, so "C:\Scripts" becomes "C:\Scripts\" and
-        ' "C:/Scripts/" is kept as is.
-        If tempstr.Substring(tempstr.Length - 1, 1) <> "\" And tempstr.Substring(tempstr.Length - 1, 1) <> "/" Then
+        ' "C:/Scripts/" is kept as is; an empty entry becomes the separator alone.
+        If Not tempstr.EndsWith("\") And Not tempstr.EndsWith("/") Then
             tempstr &= Path.DirectorySeparatorChar
         End If
         'folder ends with a proper \ / 
@@ -37,7 +37,7 @@ Public Class frmScriptFolder
         lblResults.Text = ""
         Dim tempstr As String
         tempstr = txtScriptFolder.Text
-        If tempstr.Substring(tempstr.Length - 1, 1) <> "\" And tempstr.Substring(tempstr.Length - 1, 1) <> "/" Then
+        If Not tempstr.EndsWith("\") And Not tempstr.EndsWith("/") Then
             tempstr &= Path.DirectorySeparatorChar
         End If
         'folder ends with a proper \ / 

@@ -201,6 +201,7 @@ Public Class frmScriptImport
     Private Sub btnScriptFolder_Click(sender As Object, e As EventArgs) Handles btnScriptFolder.Click
         Dim f As New frmScriptFolder
         f.ShowDialog()
+        f.Dispose()
         f = Nothing
 
         txtScriptFolder.Text = My.Settings.ExportDirectory

@@ -69,6 +69,7 @@ Public Class frmTriggers
     End Sub
 
     Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
+        If cboFile.SelectedIndex = -1 Or cboScript.SelectedIndex = -1 Or cboMethod.SelectedIndex = -1 Then Exit Sub
         Dim newrow As New TriggerData(txtDevice.Text, cboCondition.Items(cboCondition.SelectedIndex), cboFile.Items(cboFile.SelectedIndex), cboScript.Items(cboScript.SelectedIndex), cboMethod.Items(cboMethod.SelectedIndex), txtParms.Text)
         Triggers.Add(newrow)
 
@@ -128,7 +129,7 @@ Public Class frmTriggers
     End Sub
 
     Private Sub btnDeviceRefs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDeviceRefs.Click
-        Dim col As New SortedList(Of String, Integer)
+        Dim col As New List(Of KeyValuePair(Of String, Integer))
 
         lstDeviceRefs.Show()
         lstDeviceRefs.Items.Add("Retrieving Devices from HS .......")
@@ -150,17 +151,17 @@ Public Class frmTriggers
                     Continue Do
                 End If
 
-                ' SortedList.Add throws on a key already present, so two devices with the same
-                ' location2, location and name stop the listing.
-                col.Add(dev.Location2(hs) & "." & dev.Location(hs) & "." & dev.Name(hs), dev.Ref(hs))
+                ' Two devices with the same location2, location and name are both listed.
+                col.Add(New KeyValuePair(Of String, Integer)(dev.Location2(hs) & "." & dev.Location(hs) & "." & dev.Name(hs), dev.Ref(hs)))
 
             Loop While Not EN.Finished
         End If
 
         lstDeviceRefs.Items.Clear()
+        col.Sort(Function(a, b) If(a.Key = b.Key, a.Value.CompareTo(b.Value), a.Key.CompareTo(b.Key)))
         For Each k As KeyValuePair(Of String, Integer) In col
             ' Refs are zero-padded to four digits, for example 42 shows as "0042". Rows are
-            ' ordered by the location and name key, not by ref.
+            ' ordered by the location and name key, and by ref where two keys are the same.
             lstDeviceRefs.Items.Add(Format(k.Value, "0000") & "  " & k.Key)
         Next
     End Sub

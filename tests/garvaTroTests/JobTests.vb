@@ -69,6 +69,27 @@ Public Class JobTests
         StringAssert.DoesNotContain("@DONOTEXPORT", text)
         StringAssert.StartsWith("The following scripts have been exported", TakeMessageBoxTexts().Last())
         Assert.IsTrue(OnUi(Function() MainForm.Enabled), "main form usable again after the export dialog")
+        ' Export Scripts: a class whose lines are all marked is written empty, not with the lines of
+        ' the class exported before it.
+        Dim kept = Util.Exports("SendAnEmail")
+        Util.Exports("SendAnEmail") = New Specialized.StringCollection()
+        Util.Exports("SendAnEmail").Add("    Public Sub Main(ByVal Parms As Object)  ' @DONOTEXPORT")
+        Try
+            Dim done = BeginUi(Sub() MainForm.ExportScriptsToolStripMenuItem.PerformClick())
+            Dim f = FindForm(Of frmScriptExport)()
+            OnUi(Sub()
+                     f.cboFiles.SelectedItem = "EventsOneMinute.vb"
+                     f.clbScripts.SetItemChecked(f.clbScripts.Items.IndexOf("GetCallerId"), True)
+                     f.clbScripts.SetItemChecked(f.clbScripts.Items.IndexOf("SendAnEmail"), True)
+                     f.btnExportScripts.PerformClick()
+                     f.btnClose.PerformClick()
+                 End Sub)
+            Assert.IsTrue(done.WaitOne(30000))
+        Finally
+            Util.Exports("SendAnEmail") = kept
+        End Try
+        StringAssert.Contains("Public Function GetFromOpenCNAM", File.ReadAllText(Path.Combine(Setup.Work, "export", "GetCallerId.vb")))
+        Assert.AreEqual("", File.ReadAllText(Path.Combine(Setup.Work, "export", "SendAnEmail.vb")))
     End Sub
 
     <Test, Order(7)>
@@ -89,6 +110,19 @@ Public Class JobTests
         ' The helper's location file, read at startup, shows its button.
         Assert.IsTrue(OnUi(Function() MainForm.btnRunTenScriptAid.Visible))
         Dim folder = Path.Combine(Setup.Work, "export")
+        ' An empty folder is taken as the root folder, checked and saved so.
+        Dim empty = OnUi(Function()
+                             Using f As New frmScriptFolder
+                                 f.Show()
+                                 f.txtScriptFolder.Text = ""
+                                 f.btnCheckFolder.PerformClick()
+                                 f.btnSave.PerformClick()
+                                 Return f.lblResults.Text
+                             End Using
+                         End Function)
+        StringAssert.StartsWith("Access Successful. " & Path.DirectorySeparatorChar & " contains", empty)
+        Settings.Reload()
+        Assert.AreEqual(Path.DirectorySeparatorChar.ToString, Settings.ExportDirectory)
         Dim results = OnUi(Function()
                                Using f As New frmScriptFolder
                                    f.Show()
@@ -164,17 +198,26 @@ Public Class JobTests
 
     <Test, Order(13)>
     Public Sub TriggersFormShowsTriggersAndDevices()
-        Dim shown = OnUi(Function()
+        ' A second device of the same name is listed too; Add with no script chosen adds nothing.
+        Server.Devices.Add(New HsServer.Device With {.Ref = 99, .Location2 = "Virtual", .Location = "Virtual", .Name = "Guests"})
+        Dim shown As String()
+        Try
+            shown = OnUi(Function()
                              Util.Triggers.Add(New TriggerData("Virtual Virtual Guests", "Value Change", "TryIt.vb", "TryIt", "Main", "x"))
                              Using f As New frmTriggers
                                  f.Show()
                                  f.btnDeviceRefs.PerformClick()
+                                 f.btnAdd.PerformClick()
                                  Return {CStr(f.grdTriggers.Rows(0).Cells("Device").Value), f.grdTriggers.Rows.Count.ToString, String.Join("|", f.lstDeviceRefs.Items.Cast(Of String))}
                              End Using
                          End Function)
+        Finally
+            Server.Devices.RemoveAt(Server.Devices.Count - 1)
+        End Try
         Assert.AreEqual("Virtual Virtual Guests", shown(0))
         Assert.AreEqual("1", shown(1))
         StringAssert.Contains("0001  Virtual.Virtual.Guests", shown(2))
+        StringAssert.Contains("0099  Virtual.Virtual.Guests", shown(2))
     End Sub
 
     <Test, Order(14)>
