@@ -1333,8 +1333,10 @@ Public Class belviTix
             My.Settings.Save()
 
             MyLog("belviTix Closing")
-            If Not hs Is Nothing Then hs.DebugMode = 0
-            If Not hs Is Nothing Then hs.WriteLog("belviTix", "belviTix Closing")
+            If Not hs Is Nothing Then
+                hs.DebugMode = 0
+                hs.WriteLog("belviTix", "belviTix Closing")
+            End If
             HSPI.bShutDown = True
         Catch ex As Exception
 
