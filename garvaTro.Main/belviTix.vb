@@ -1638,8 +1638,7 @@ Public Class belviTix
     ''' </summary>
     Private Sub tenScriptAidMenuItem_Click(sender As Object, e As EventArgs) Handles tenScriptAidMenuItem.Click
 
-        Dim myFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-        Dim ApplocationLocation As String = myFolder & Path.DirectorySeparatorChar & "tenScriptAidLocation.txt"
+        Dim ApplocationLocation As String = SavedLocation
         If Not File.Exists(ApplocationLocation) Then
             MsgBox("Could not find the saved location of TenScriptAid" & Environment.NewLine & Environment.NewLine _
             & "Make sure that you have run tenScriptAid 1.25 or higher at least once", , "belviTix")
@@ -1685,8 +1684,7 @@ Public Class belviTix
     ''' </summary>
     Private Sub tenHsEventsMenuItem_Click(sender As Object, e As EventArgs) Handles tenHsEventsMenuItem.Click
 
-        Dim myFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-        Dim ApplocationLocation As String = myFolder & Path.DirectorySeparatorChar & "tenHsEventsLocation.txt"
+        Dim ApplocationLocation As String = SavedLocation2
         If Not File.Exists(ApplocationLocation) Then
             MsgBox("Could not find the saved location of tenHsEvents" & Environment.NewLine & Environment.NewLine _
             & "Make sure that you have run tenHsEvents at least once", , "belviTix")
@@ -1735,8 +1733,7 @@ Public Class belviTix
             My.Settings.Save()
 
             If chkUseHsEventsForLog.Checked Then
-                Dim myFolder As String = My.Computer.FileSystem.SpecialDirectories.MyDocuments
-                Dim ApplocationLocation As String = myFolder & Path.DirectorySeparatorChar & "tenHsEventsLocation.txt"
+                Dim ApplocationLocation As String = SavedLocation2
                 If Not File.Exists(ApplocationLocation) Then
                     MsgBox("Could not find the saved location of tenHsEvents" & Environment.NewLine & Environment.NewLine _
                     & "Make sure that you have run tenHsEvents at least once", , "belviTix")
